@@ -10,9 +10,9 @@ Public Class EnvioMail
         Dim correo As New System.Net.Mail.MailMessage()
         Dim smtp As New System.Net.Mail.SmtpClient()
         smtp.Credentials = New System.Net.NetworkCredential("info@remitos.example", "SMTP_PASSWORD_PLACEHOLDER")
-        smtp.Host = "smtp.correo.example"
-        smtp.Port = 587
-        smtp.EnableSsl = True
+        smtp.Host = System.Configuration.ConfigurationManager.AppSettings("SmtpHost")
+        smtp.Port = CInt(System.Configuration.ConfigurationManager.AppSettings("SmtpPort"))
+        smtp.EnableSsl = CBool(System.Configuration.ConfigurationManager.AppSettings("SmtpSsl"))
         Try
 
 

@@ -2,13 +2,15 @@ Public Class frmActa
     Private Sub txtGenerar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdGenerar.Click
         Cursor.Current = Cursors.WaitCursor
         Dim rem0 As Remito = New Remito
-        ' Any value other than "TUNILCO" uses the Pena note system.
-        If sistemaRemito = "TUNILCO" Then
+        ' Any value other than "DALROZA" uses the Pena note system.
+        If sistemaRemito = "DALROZA" Then
 
             frmRemito.lblComentarioActa.Text = txtTexto.Text
 
             Dim n As New pRemito
             rem0 = n.obtenerRemitoPorId(frmRemito.txtId.Text, False)
+            ' modificarRemito and the PDF find the note by Numero.
+            rem0.Numero = frmRemito.txtId.Text
             rem0.ComentarioActa = txtTexto.Text
             n.modificarRemito(rem0)
             ' Refreshed after the save so the list shows the new comment.
@@ -41,7 +43,7 @@ Public Class frmActa
     ''' Starts from the open note's comment, so reopening edits the saved text.
     ''' </summary>
     Private Sub frmActa_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        If sistemaRemito = "TUNILCO" Then
+        If sistemaRemito = "DALROZA" Then
             txtTexto.Text = frmRemito.lblComentarioActa.Text
         Else
             txtTexto.Text = frmRemitoPena.lblComentarioActa.Text

@@ -48,7 +48,7 @@ Public Class frmAdjuntarCostoPena
         cboRemito.AutoCompleteSource = AutoCompleteSource.CustomSource
     End Sub
 
-    Public Sub CboClienteLostFocus(sender As Object, e As EventArgs)
+    Public Sub CboClienteLostFocus(sender As Object, e As EventArgs) Handles cboRemito.LostFocus
         Dim temp As String
         Dim id, numchr As Integer
 
@@ -101,7 +101,7 @@ Public Class frmAdjuntarCostoPena
         Next
     End Sub
 
-    Private Sub lstLista_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub lstLista_KeyDown(sender As Object, e As KeyEventArgs) Handles lstLista.KeyDown
         ' Agrega items a lista de costos por medio del teclado
 
         If e.KeyCode = Keys.Enter Then
@@ -449,7 +449,7 @@ Public Class frmAdjuntarCostoPena
         txtCodigoCosto.Focus()
     End Sub
 
-    Private Sub lstCostosElegidos_CellEndEdit(sender As Object, e As DataGridViewCellEventArgs)
+    Private Sub lstCostosElegidos_CellEndEdit(sender As Object, e As DataGridViewCellEventArgs) Handles lstCostosElegidos.CellEndEdit
         ' Suma al abandonar la celda
 
         ' Sumador de Monto
@@ -470,7 +470,7 @@ Public Class frmAdjuntarCostoPena
         lstCostosElegidos.Rows.Add("", "", "", "TOTAL: " & TotalSug, "TOTAL: " & TotalReal)
     End Sub
 
-    Private Sub txtCodigoCosto_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub txtCodigoCosto_KeyDown(sender As Object, e As KeyEventArgs) Handles txtCodigoCosto.KeyDown
         ' Agrega items a lista de costos por medio de codigos de costos
 
         If e.KeyCode = Keys.Enter Then
@@ -495,7 +495,7 @@ Public Class frmAdjuntarCostoPena
         End If
     End Sub
 
-    Private Sub lstCostosElegidos_ColumnHeaderMouseClick(sender As Object, e As DataGridViewCellMouseEventArgs)
+    Private Sub lstCostosElegidos_ColumnHeaderMouseClick(sender As Object, e As DataGridViewCellMouseEventArgs) Handles lstCostosElegidos.ColumnHeaderMouseClick
         ' Ordenar click de columna, evitando que se ordene la fila de Total
 
         Dim textoCelda As String = lstCostosElegidos.Rows(0).Cells(3).Value
