@@ -54,6 +54,9 @@ Public Class EnvioMail
         Catch ex As System.FormatException
             MessageBox.Show("Destinatarios no válidos", "Error!", MessageBoxButtons.OK, MessageBoxIcon.Error)
             enviarMail = False
+        Finally
+            ' Closes the attachment, so the note's PDF can be written again.
+            correo.Dispose()
         End Try
     End Function
 End Class

@@ -722,7 +722,7 @@ Partial Class frmRemito
         '
         'cmdActa
         '
-        Me.cmdActa.Location = New System.Drawing.Point(640, 538)
+        Me.cmdActa.Location = New System.Drawing.Point(440, 538)
         Me.cmdActa.Name = "cmdActa"
         Me.cmdActa.Size = New System.Drawing.Size(140, 25)
         Me.cmdActa.TabIndex = 76

@@ -672,7 +672,7 @@ Partial Class frmRemitoPena
         '
         'cmdActa
         '
-        Me.cmdActa.Location = New System.Drawing.Point(640, 542)
+        Me.cmdActa.Location = New System.Drawing.Point(440, 542)
         Me.cmdActa.Name = "cmdActa"
         Me.cmdActa.Size = New System.Drawing.Size(140, 25)
         Me.cmdActa.TabIndex = 70
@@ -681,7 +681,7 @@ Partial Class frmRemitoPena
         '
         'cmdDescripcion
         '
-        Me.cmdDescripcion.Location = New System.Drawing.Point(790, 542)
+        Me.cmdDescripcion.Location = New System.Drawing.Point(590, 542)
         Me.cmdDescripcion.Name = "cmdDescripcion"
         Me.cmdDescripcion.Size = New System.Drawing.Size(140, 25)
         Me.cmdDescripcion.TabIndex = 71
@@ -690,7 +690,7 @@ Partial Class frmRemitoPena
         '
         'cmdPaste
         '
-        Me.cmdPaste.Location = New System.Drawing.Point(940, 542)
+        Me.cmdPaste.Location = New System.Drawing.Point(740, 542)
         Me.cmdPaste.Name = "cmdPaste"
         Me.cmdPaste.Size = New System.Drawing.Size(140, 25)
         Me.cmdPaste.TabIndex = 72
@@ -701,7 +701,7 @@ Partial Class frmRemitoPena
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(1102, 582)
+        Me.ClientSize = New System.Drawing.Size(924, 582)
         Me.Controls.Add(Me.lblId)
         Me.Controls.Add(Me.txtId)
         Me.Controls.Add(Me.lblSres)
