@@ -25,7 +25,7 @@ Public Class PruebaConBd
     End Sub
 
     Public Shared Function Sql(ByVal texto As String) As Object
-        Using conn As New MySqlConnection(connGlobal.ConnectionString)
+        Using conn As New MySqlConnection(Configuration.ConfigurationManager.ConnectionStrings("IxraTec").ConnectionString)
             conn.Open()
             Return New MySqlCommand(texto, conn).ExecuteScalar()
         End Using
