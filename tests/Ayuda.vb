@@ -14,7 +14,14 @@ Public Class PruebaConBd
         Limpiar()
     End Sub
 
+    ''' <summary>Also closes what a failed test left open, so the next test starts clean.</summary>
     Public Sub Dispose() Implements IDisposable.Dispose
+        Using New Dialogos("No")
+            For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                ' Closing the main window would end the program.
+                If TypeOf f Is MainForm Then f.Hide() Else f.Close()
+            Next
+        End Using
         Limpiar()
     End Sub
 

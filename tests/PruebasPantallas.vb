@@ -121,24 +121,24 @@ Public Class PruebasPantallas
         Dim archivo = Pdf("Acta_DALROZA_1.pdf")
         Dim adjuntar As New frmAdjuntarCosto
         adjuntar.cboRemito.Text = "1"
-        Dim d As New Dialogos("No")
-        adjuntar.Show()
-        Buscar(Of Button)(adjuntar, "cmdVerRto").PerformClick()
-        Dim nota As frmRemito = Formularios.frmRemito
-        Assert.True(nota.Visible)
-        Assert.Equal({"1", "Ana", "DUA-Ana", "INGRESO"}, {nota.txtId.Text, nota.cboSres.Text, nota.txtDua.Text, nota.cboTipo.Text})
+        Using d As New Dialogos("No")
+            adjuntar.Show()
+            Buscar(Of Button)(adjuntar, "cmdVerRto").PerformClick()
+            Dim nota As frmRemito = Formularios.frmRemito
+            Assert.True(nota.Visible)
+            Assert.Equal({"1", "Ana", "DUA-Ana", "INGRESO"}, {nota.txtId.Text, nota.cboSres.Text, nota.txtDua.Text, nota.cboTipo.Text})
 
-        nota.cmdActa.PerformClick()
-        Formularios.frmActa.txtTexto.Text = "Sin faltantes"
-        Formularios.frmActa.cmdGenerar.PerformClick()
-        Assert.Equal("Sin faltantes", DirectCast(New pRemito().obtenerRemitos("", "", "", "", "", "DESDEADJUNTARCOSTO"), List(Of Remito))(0).ComentarioActa)
-        Assert.True(nota.lblTieneActa.Visible)
-        Assert.Equal("Sin faltantes", nota.lblComentarioActa.Text)
-        Assert.Contains("Sin faltantes", TextoPdf(archivo))
-        Assert.Contains("N°: 1", TextoPdf(archivo))
-        nota.Close()
-        adjuntar.Close()
-        d.Dispose()
+            nota.cmdActa.PerformClick()
+            Formularios.frmActa.txtTexto.Text = "Sin faltantes"
+            Formularios.frmActa.cmdGenerar.PerformClick()
+            Assert.Equal("Sin faltantes", DirectCast(New pRemito().obtenerRemitos("", "", "", "", "", "DESDEADJUNTARCOSTO"), List(Of Remito))(0).ComentarioActa)
+            Assert.True(nota.lblTieneActa.Visible)
+            Assert.Equal("Sin faltantes", nota.lblComentarioActa.Text)
+            Assert.Contains("Sin faltantes", TextoPdf(archivo))
+            Assert.Contains("N°: 1", TextoPdf(archivo))
+            nota.Close()
+            adjuntar.Close()
+        End Using
     End Sub
 
     <Fact>
@@ -148,51 +148,51 @@ Public Class PruebasPantallas
         Dim archivo = Pdf("Acta_PENA_1.pdf")
         Dim adjuntar As New frmAdjuntarCostoPena
         adjuntar.cboRemito.Text = "1"
-        Dim d As New Dialogos("No")
-        adjuntar.Show()
-        Buscar(Of Button)(adjuntar, "cmdVerRto").PerformClick()
-        Dim nota As frmRemitoPena = Formularios.frmRemitoPena
-        Assert.Equal({"1", "Bruno", "Cajas"}, {nota.txtId.Text, nota.txtSres.Text, nota.txtDescripcion.Text})
+        Using d As New Dialogos("No")
+            adjuntar.Show()
+            Buscar(Of Button)(adjuntar, "cmdVerRto").PerformClick()
+            Dim nota As frmRemitoPena = Formularios.frmRemitoPena
+            Assert.Equal({"1", "Bruno", "Cajas"}, {nota.txtId.Text, nota.txtSres.Text, nota.txtDescripcion.Text})
 
-        nota.cmdActa.PerformClick()
-        Assert.Equal("", Formularios.frmActa.txtTexto.Text)
-        Formularios.frmActa.txtTexto.Text = "Entrega conforme"
-        Formularios.frmActa.cmdGenerar.PerformClick()
-        Assert.Equal("Entrega conforme", New pRemitoPena().obtenerRemitoPorId("1").ComentarioActa)
-        Assert.True(nota.lblTieneActa.Visible)
-        Assert.Contains("Entrega conforme", TextoPdf(archivo))
+            nota.cmdActa.PerformClick()
+            Assert.Equal("", Formularios.frmActa.txtTexto.Text)
+            Formularios.frmActa.txtTexto.Text = "Entrega conforme"
+            Formularios.frmActa.cmdGenerar.PerformClick()
+            Assert.Equal("Entrega conforme", New pRemitoPena().obtenerRemitoPorId("1").ComentarioActa)
+            Assert.True(nota.lblTieneActa.Visible)
+            Assert.Contains("Entrega conforme", TextoPdf(archivo))
 
-        nota.cmdDescripcion.PerformClick()
-        Dim descripcion As frmDescripcionMaximizado = Formularios.frmDescripcionMaximizado
-        Assert.Equal("Cajas", Buscar(Of RichTextBox)(descripcion, "txtDescripcion").Text)
-        Buscar(Of RichTextBox)(descripcion, "txtDescripcion").Text = "Cajas y pallets"
-        descripcion.Close()
-        Assert.Equal("Cajas y pallets", nota.txtDescripcion.Text)
+            nota.cmdDescripcion.PerformClick()
+            Dim descripcion As frmDescripcionMaximizado = Formularios.frmDescripcionMaximizado
+            Assert.Equal("Cajas", Buscar(Of RichTextBox)(descripcion, "txtDescripcion").Text)
+            Buscar(Of RichTextBox)(descripcion, "txtDescripcion").Text = "Cajas y pallets"
+            descripcion.Close()
+            Assert.Equal("Cajas y pallets", nota.txtDescripcion.Text)
 
-        nota.txtPaste.Text = "Pedido 4455"
-        nota.cmdPaste.PerformClick()
-        Dim paste As frmPasteMaximizado = Formularios.frmPasteMaximizado
-        Dim texto = Buscar(Of RichTextBox)(paste, "txtPasteMaximizado")
-        Assert.Equal("Pedido 4455", texto.Text)
-        texto.Text = "Pedido 4455: 12 cajas"
+            nota.txtPaste.Text = "Pedido 4455"
+            nota.cmdPaste.PerformClick()
+            Dim paste As frmPasteMaximizado = Formularios.frmPasteMaximizado
+            Dim texto = Buscar(Of RichTextBox)(paste, "txtPasteMaximizado")
+            Assert.Equal("Pedido 4455", texto.Text)
+            texto.Text = "Pedido 4455: 12 cajas"
 
-        ' The form's own print document draws the page, as its print preview does.
-        Dim documento = DirectCast(GetType(frmPasteMaximizado).GetField("_printDocument1", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(paste), PrintDocument)
-        Dim margenes As New Rectangle(50, 50, 300, 200)
-        Using hoja As New Bitmap(400, 300), g = Graphics.FromImage(hoja)
-            g.Clear(Color.White)
-            Evento(documento, "OnPrintPage", New PrintPageEventArgs(g, margenes, New Rectangle(0, 0, 400, 300), Nothing))
-            Dim tinta = Function(x As Integer, y As Integer) hoja.GetPixel(x, y).R < 128
-            Dim dentro = Enumerable.Range(0, 400).Sum(Function(x) Enumerable.Range(0, 300).Count(Function(y) tinta(x, y) AndAlso margenes.Contains(x, y)))
-            Dim fuera = Enumerable.Range(0, 400).Sum(Function(x) Enumerable.Range(0, 300).Count(Function(y) tinta(x, y) AndAlso Not margenes.Contains(x, y)))
-            Assert.True(dentro > 100)
-            Assert.Equal(0, fuera)
+            ' The form's own print document draws the page, as its print preview does.
+            Dim documento = DirectCast(GetType(frmPasteMaximizado).GetField("_printDocument1", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(paste), PrintDocument)
+            Dim margenes As New Rectangle(50, 50, 300, 200)
+            Using hoja As New Bitmap(400, 300), g = Graphics.FromImage(hoja)
+                g.Clear(Color.White)
+                Evento(documento, "OnPrintPage", New PrintPageEventArgs(g, margenes, New Rectangle(0, 0, 400, 300), Nothing))
+                Dim tinta = Function(x As Integer, y As Integer) hoja.GetPixel(x, y).R < 128
+                Dim dentro = Enumerable.Range(0, 400).Sum(Function(x) Enumerable.Range(0, 300).Count(Function(y) tinta(x, y) AndAlso margenes.Contains(x, y)))
+                Dim fuera = Enumerable.Range(0, 400).Sum(Function(x) Enumerable.Range(0, 300).Count(Function(y) tinta(x, y) AndAlso Not margenes.Contains(x, y)))
+                Assert.True(dentro > 100)
+                Assert.Equal(0, fuera)
+            End Using
+            paste.Close()
+            Assert.Equal("Pedido 4455: 12 cajas", nota.txtPaste.Text)
+            nota.Close()
+            adjuntar.Close()
         End Using
-        paste.Close()
-        Assert.Equal("Pedido 4455: 12 cajas", nota.txtPaste.Text)
-        nota.Close()
-        adjuntar.Close()
-        d.Dispose()
     End Sub
 
     <Fact>
@@ -213,31 +213,31 @@ Public Class PruebasPantallas
         Directory.CreateDirectory(CarpetaCorreo())
         Dim correos = Directory.GetFiles(CarpetaCorreo()).Length
 
-        Dim d As New Dialogos("No")
-        Dim f As Form = Activator.CreateInstance(Of T)()
-        Buscar(Of ComboBox)(f, "cboRemito").Text = "1"
-        f.Show()
-        agregarDeLista(Buscar(Of ListView)(f, "lstLista"))
-        Dim codigo = Buscar(Of TextBox)(f, "txtCodigoCosto")
-        codigo.Text = "2"
-        Evento(codigo, "OnKeyDown", New KeyEventArgs(Keys.Enter))
-        Assert.Equal("", codigo.Text)
-        Buscar(Of Button)(f, "cmdActualizar").PerformClick()
-        Assert.Contains("Se adjuntaron correctamente los costos", d.Mensajes)
-        f.Close()
-        Assert.Equal(2L, PruebaConBd.Sql("select count(*) from " & tablaCostos))
-        Dim texto = TextoPdf(archivo)
-        For Each parte In {"N°: 1", "Flete", "Estiba", "50,5", "TOTAL: 150,50"}
-            Assert.Contains(parte, texto)
-        Next
-        Assert.Equal("", estado())
+        Using d As New Dialogos("No")
+            Dim f As Form = Activator.CreateInstance(Of T)()
+            Buscar(Of ComboBox)(f, "cboRemito").Text = "1"
+            f.Show()
+            agregarDeLista(Buscar(Of ListView)(f, "lstLista"))
+            Dim codigo = Buscar(Of TextBox)(f, "txtCodigoCosto")
+            codigo.Text = "2"
+            Evento(codigo, "OnKeyDown", New KeyEventArgs(Keys.Enter))
+            Assert.Equal("", codigo.Text)
+            Buscar(Of Button)(f, "cmdActualizar").PerformClick()
+            Assert.Contains("Se adjuntaron correctamente los costos", d.Mensajes)
+            f.Close()
+            Assert.Equal(2L, PruebaConBd.Sql("select count(*) from " & tablaCostos))
+            Dim texto = TextoPdf(archivo)
+            For Each parte In {"N°: 1", "Flete", "Estiba", "50,5", "TOTAL: 150,50"}
+                Assert.Contains(parte, texto)
+            Next
+            Assert.Equal("", estado())
 
-        f = Activator.CreateInstance(Of T)()
-        Buscar(Of ComboBox)(f, "cboRemito").Text = "1"
-        f.Show()
-        Buscar(Of Button)(f, "cmdGenerar").PerformClick()
-        f.Close()
-        d.Dispose()
+            f = Activator.CreateInstance(Of T)()
+            Buscar(Of ComboBox)(f, "cboRemito").Text = "1"
+            f.Show()
+            Buscar(Of Button)(f, "cmdGenerar").PerformClick()
+            f.Close()
+        End Using
         Assert.Equal("ENVIADO_OF", estado())
         Dim nuevo = Directory.GetFiles(CarpetaCorreo()).OrderBy(Function(x) File.GetLastWriteTime(x)).Last()
         Assert.Equal(correos + 1, Directory.GetFiles(CarpetaCorreo()).Length)
