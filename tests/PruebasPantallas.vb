@@ -121,7 +121,7 @@ Public Class PruebasPantallas
         Dim archivo = Pdf("Acta_DALROZA_1.pdf")
         Dim adjuntar As New frmAdjuntarCosto
         adjuntar.cboRemito.Text = "1"
-        Using d As New Dialogos("No")
+        Using New Dialogos("No")
             adjuntar.Show()
             Buscar(Of Button)(adjuntar, "cmdVerRto").PerformClick()
             Dim nota As frmRemito = Formularios.frmRemito
@@ -148,7 +148,7 @@ Public Class PruebasPantallas
         Dim archivo = Pdf("Acta_PENA_1.pdf")
         Dim adjuntar As New frmAdjuntarCostoPena
         adjuntar.cboRemito.Text = "1"
-        Using d As New Dialogos("No")
+        Using New Dialogos("No")
             adjuntar.Show()
             Buscar(Of Button)(adjuntar, "cmdVerRto").PerformClick()
             Dim nota As frmRemitoPena = Formularios.frmRemitoPena
