@@ -16,8 +16,8 @@ Public Class EnvioMail
         Try
 
 
-            ' Accepts a comma-separated list; a malformed address throws FormatException, handled
-            ' by the outer Catch.
+            ' Accepts a comma-separated list; a malformed address throws FormatException and an
+            ' empty one ArgumentException, handled by the outer Catch.
             correo.[To].Add(para)
 
             ' In VB, Nothing equals "", so a null address also skips this.
@@ -42,21 +42,27 @@ Public Class EnvioMail
                 smtp.Send(correo)
 
                 ' Reached only if Send returns, so a failed send leaves the note's state
-                ' unchanged.
-                Dim [rem] As New pRemito()
-                [rem].actualizarEstado(r)
+                ' unchanged. The state goes to the table of the system logged in.
+                If sistemaRemito = "DALROZA" Then
+                    Dim [rem] As New pRemito()
+                    [rem].actualizarEstado(r)
+                Else
+                    Dim remPena As New pRemitoPena()
+                    remPena.actualizarEstado(r)
+                End If
                 enviarMail = True
 
             Catch ex As System.Net.Mail.SmtpException
                 MessageBox.Show(ex.ToString(), "Error!", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 enviarMail = False
             End Try
-        Catch ex As System.FormatException
+        Catch ex As System.Exception When TypeOf ex Is System.FormatException OrElse TypeOf ex Is System.ArgumentException
             MessageBox.Show("Destinatarios no válidos", "Error!", MessageBoxButtons.OK, MessageBoxIcon.Error)
             enviarMail = False
         Finally
-            ' Closes the attachment, so the note's PDF can be written again.
+            ' Closes the attachment, so the note's PDF can be written again, and the connection.
             correo.Dispose()
+            smtp.Dispose()
         End Try
     End Function
 End Class

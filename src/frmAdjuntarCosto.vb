@@ -145,7 +145,7 @@ Public Partial Class frmAdjuntarCosto
 	End Sub
 
 	Private Sub lstLista_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles lstLista.KeyDown
-		If (e.KeyCode = Keys.Enter) Then
+		If (e.KeyCode = Keys.Enter) AndAlso lstLista.SelectedIndices.Count > 0 Then
 			agregarCostos(lstLista.Items.Item(lstLista.SelectedIndices(0)).SubItems(0).Text, lstLista.Items.Item(lstLista.SelectedIndices(0)).SubItems(1).Text, lstLista.Items.Item(lstLista.SelectedIndices(0)).SubItems(2).Text, lstLista.Items.Item(lstLista.SelectedIndices(0)).SubItems(3).Text)
 		End If
 	End Sub
@@ -165,9 +165,9 @@ Public Partial Class frmAdjuntarCosto
 
 		For Each row As DataGridViewRow In lstCostosElegidos.Rows
 			' Val reads digits up to the first non-numeric character and takes only "." as decimal
-			' point, whatever the culture. A "TOTAL: 40" cell therefore adds 0.
-			total += Val(row.Cells(3).Value)
-			totalReal += Val(row.Cells(4).Value)
+			' point, so a decimal comma is turned into "." first. A "TOTAL: 40" cell adds 0.
+			total += Val(Replace(row.Cells(3).Value, ",", "."))
+			totalReal += Val(Replace(row.Cells(4).Value, ",", "."))
 		Next
 
 		' This totals row must stay last, because saving skips the last row and the next add
@@ -226,6 +226,12 @@ Public Partial Class frmAdjuntarCosto
 		
 
 		If cboRemito.Text <> "" Then
+			' A number typed without picking it from the list is loaded first, and nothing is saved:
+			' the grid and r still hold the note shown before.
+			If cboRemito.Text <> Convert.ToString(r.Id) Then
+				cargarCostos()
+				Exit Sub
+			End If
 
 			Dim pcr = New pCostoRemito
 			Dim pRemito As pRemito = New pRemito
@@ -277,6 +283,7 @@ Public Partial Class frmAdjuntarCosto
 
 					If enviado = False Then
 						r.Estado = ""
+						pRemito.actualizarEstado(r)
 					End If
 				End If
 
@@ -311,17 +318,20 @@ Public Partial Class frmAdjuntarCosto
 					Dim totalReal As Double = 0
 
 					' The old totals row is still in the grid here, but Val turns its "TOTAL: ..."
-					' text into 0, so the sums are unaffected.
+					' text into 0, so the sums are unaffected. It is dropped only if it is last, and a
+					' new one is added only while costs remain.
 					For Each row As DataGridViewRow In lstCostosElegidos.Rows
-						total += Val(row.Cells(3).Value)
-						totalReal += Val(row.Cells(4).Value)
+						total += Val(Replace(row.Cells(3).Value, ",", "."))
+						totalReal += Val(Replace(row.Cells(4).Value, ",", "."))
 					Next
 
-					If lstCostosElegidos.RowCount > 1 Then
+					If lstCostosElegidos.RowCount > 0 AndAlso Convert.ToString(lstCostosElegidos.Rows.Item(lstCostosElegidos.RowCount - 1).Cells(3).Value).StartsWith("TOTAL") Then
 						lstCostosElegidos.Rows.Remove(lstCostosElegidos.Rows.Item(lstCostosElegidos.RowCount - 1))
 					End If
 
-					lstCostosElegidos.Rows.Add("", "", "", "TOTAL: " & total, "TOTAL: " & totalReal)
+					If lstCostosElegidos.RowCount > 0 Then
+						lstCostosElegidos.Rows.Add("", "", "", "TOTAL: " & total, "TOTAL: " & totalReal)
+					End If
 				Catch ex As Exception
 					MessageBox.Show("ERROR! " & ex.Message, "", MessageBoxButtons.OK, MessageBoxIcon.Error)
 				End Try
@@ -333,15 +343,17 @@ Public Partial Class frmAdjuntarCosto
 				Dim totalReal As Double = 0
 
 				For Each row As DataGridViewRow In lstCostosElegidos.Rows
-					total += Val(row.Cells(3).Value)
-					totalReal += Val(row.Cells(4).Value)
+					total += Val(Replace(row.Cells(3).Value, ",", "."))
+					totalReal += Val(Replace(row.Cells(4).Value, ",", "."))
 				Next
 
-				If lstCostosElegidos.RowCount > 1 Then
+				If lstCostosElegidos.RowCount > 0 AndAlso Convert.ToString(lstCostosElegidos.Rows.Item(lstCostosElegidos.RowCount - 1).Cells(3).Value).StartsWith("TOTAL") Then
 					lstCostosElegidos.Rows.Remove(lstCostosElegidos.Rows.Item(lstCostosElegidos.RowCount - 1))
 				End If
 
-				lstCostosElegidos.Rows.Add("", "", "", "TOTAL: " & total, "TOTAL: " & totalReal)
+				If lstCostosElegidos.RowCount > 0 Then
+					lstCostosElegidos.Rows.Add("", "", "", "TOTAL: " & total, "TOTAL: " & totalReal)
+				End If
 			End If
 
 
@@ -372,7 +384,7 @@ Public Partial Class frmAdjuntarCosto
 			txtCodigoCosto.Enabled = True
 		Else
 			lstLista.Enabled = False
-			txtCodigoCosto.Enabled = True
+			txtCodigoCosto.Enabled = False
 		End If
 
 		' Clearing also drops the totals row. The loaders below rely on an empty grid, so row j is
@@ -614,8 +626,8 @@ Public Partial Class frmAdjuntarCosto
 		End If
 
 		For Each row As DataGridViewRow In lstCostosElegidos.Rows
-			total += Val(row.Cells(3).Value)
-			totalReal += Val(row.Cells(4).Value)
+			total += Val(Replace(row.Cells(3).Value, ",", "."))
+			totalReal += Val(Replace(row.Cells(4).Value, ",", "."))
 		Next
 
 		lstCostosElegidos.Rows.Add("", "", "", "TOTAL: " & total, "TOTAL: " & totalReal)
@@ -643,9 +655,9 @@ Public Partial Class frmAdjuntarCosto
 			Dim costoSeleccionado = New Costo
 			Dim pCosto = New pCosto
 
-			' A cost is added only when the code resolves to one with a non-empty Codigo. The box
-			' is cleared only then, so a miss leaves the typed code in place.
-			If txtCodigoCosto.Text <> "" Then
+			' A cost is added only when a numeric code resolves to one with a non-empty Codigo. The
+			' box is cleared only then, so a miss leaves the typed code in place.
+			If IsNumeric(txtCodigoCosto.Text) Then
 				costoSeleccionado = DirectCast(pCosto.obtenerCostosPorCodigo(CInt(txtCodigoCosto.Text)), Costo)
 				If costoSeleccionado IsNot Nothing Then
 					If costoSeleccionado.Codigo <> "" Then

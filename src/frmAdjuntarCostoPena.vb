@@ -104,7 +104,7 @@ Public Class frmAdjuntarCostoPena
     Private Sub lstLista_KeyDown(sender As Object, e As KeyEventArgs) Handles lstLista.KeyDown
         ' Agrega items a lista de costos por medio del teclado
 
-        If e.KeyCode = Keys.Enter Then
+        If e.KeyCode = Keys.Enter AndAlso lstLista.SelectedIndices.Count > 0 Then
             ' Subitems follow the disenoLista order: Id, Código, Descripción, Monto.
             agregarCostos(lstLista.Items(lstLista.SelectedIndices(0)).SubItems(0).Text,
                           lstLista.Items(lstLista.SelectedIndices(0)).SubItems(1).Text,
@@ -132,9 +132,9 @@ Public Class frmAdjuntarCostoPena
 
         For Each fila As DataGridViewRow In lstCostosElegidos.Rows
             ' Val stops at the first character it cannot read, so the "TOTAL: ..." row adds 0. It
-            ' reads only "." as a decimal point: "12.5" adds 12.5 but "12,5" adds 12.
-            TotalSug += Val(fila.Cells(3).Value)
-            TotalReal += Val(fila.Cells(4).Value)
+            ' reads only "." as a decimal point, so a decimal comma is turned into "." first.
+            TotalSug += Val(Replace(fila.Cells(3).Value, ",", "."))
+            TotalReal += Val(Replace(fila.Cells(4).Value, ",", "."))
         Next
 
         ' Se le adjunta un valor nulo, ya que con lo que viene de DB serían 7 columnas
@@ -182,6 +182,12 @@ Public Class frmAdjuntarCostoPena
         Next
 
         If cboRemito.Text <> "" Then
+            ' A number typed without picking it from the list is loaded first, and nothing is saved:
+            ' the grid and r still hold the remito shown before.
+            If cboRemito.Text <> Convert.ToString(r.Id) Then
+                cargarCostos()
+                Exit Sub
+            End If
             Dim pCostoRemito As New pCostoRemitoPena
             Dim pRemito As New pRemitoPena
             Try
@@ -214,10 +220,9 @@ Public Class frmAdjuntarCostoPena
                                                 "NOTIFICACION IxraTec: Se ha ingresado un nuevo remito", r)
 
                     If enviado = False Then
-                        ' Only the in-memory remito is reset when the mail fails. No second
-                        ' actualizarEstado call follows, so a state already written above is left
-                        ' as it was.
+                        ' The state written above is reset when the mail fails.
                         r.Estado = ""
+                        pRemito.actualizarEstado(r)
                     End If
 
                 End If
@@ -238,7 +243,7 @@ Public Class frmAdjuntarCostoPena
             txtCodigoCosto.Enabled = True
         Else
             lstLista.Enabled = False
-            txtCodigoCosto.Enabled = True
+            txtCodigoCosto.Enabled = False
         End If
 
         ' limpieza de elementos dentro de la grilla
@@ -350,8 +355,8 @@ Public Class frmAdjuntarCostoPena
                                    listaCostos(i).Id)
 
             ' Rows(i) lines up with listaCostos(i) only because cargarCostos cleared the grid
-            ' first. These sums convert cells with the current culture, unlike Val elsewhere:
-            ' under es-ES, "12,5" adds 12.5 here but 12 through Val.
+            ' first. These sums convert cells with the current culture: under es-ES, "12,5" adds
+            ' 12.5.
             TotalSug += lstCostosElegidos.Rows(i).Cells(3).Value
             TotalReal += lstCostosElegidos.Rows(i).Cells(4).Value
         Next
@@ -463,8 +468,8 @@ Public Class frmAdjuntarCostoPena
         End If
 
         For Each fila As DataGridViewRow In lstCostosElegidos.Rows
-            TotalSug += Val(fila.Cells(3).Value)
-            TotalReal += Val(fila.Cells(4).Value)
+            TotalSug += Val(Replace(fila.Cells(3).Value, ",", "."))
+            TotalReal += Val(Replace(fila.Cells(4).Value, ",", "."))
         Next
 
         lstCostosElegidos.Rows.Add("", "", "", "TOTAL: " & TotalSug, "TOTAL: " & TotalReal)
@@ -478,7 +483,7 @@ Public Class frmAdjuntarCostoPena
             Dim costo As New Costo
             Dim pCosto As New pCosto
 
-            If txtCodigoCosto.Text <> "" Then
+            If IsNumeric(txtCodigoCosto.Text) Then
                 costo = pCosto.obtenerCostosPorCodigo(txtCodigoCosto.Text)
 
                 ' Si encuentra el código
@@ -497,6 +502,7 @@ Public Class frmAdjuntarCostoPena
 
     Private Sub lstCostosElegidos_ColumnHeaderMouseClick(sender As Object, e As DataGridViewCellMouseEventArgs) Handles lstCostosElegidos.ColumnHeaderMouseClick
         ' Ordenar click de columna, evitando que se ordene la fila de Total
+        If lstCostosElegidos.RowCount = 0 Then Exit Sub
 
         Dim textoCelda As String = lstCostosElegidos.Rows(0).Cells(3).Value
 
@@ -664,17 +670,21 @@ Public Class frmAdjuntarCostoPena
                         Dim TotalReal As Double = 0
 
                         ' The old TOTAL row is still present while summing, but Val reads it as 0.
+                        ' It is dropped only if it is last, and a new one is added only while costs
+                        ' remain.
                         For Each fila As DataGridViewRow In lstCostosElegidos.Rows
-                            TotalSug += Val(fila.Cells(3).Value)
-                            TotalReal += Val(fila.Cells(4).Value)
+                            TotalSug += Val(Replace(fila.Cells(3).Value, ",", "."))
+                            TotalReal += Val(Replace(fila.Cells(4).Value, ",", "."))
                         Next
 
 
-                        If lstCostosElegidos.RowCount > 1 Then
+                        If lstCostosElegidos.RowCount > 0 AndAlso Convert.ToString(lstCostosElegidos.Rows(lstCostosElegidos.RowCount - 1).Cells(3).Value).StartsWith("TOTAL") Then
                             lstCostosElegidos.Rows.Remove(lstCostosElegidos.Rows(lstCostosElegidos.RowCount - 1))
                         End If
 
-                        lstCostosElegidos.Rows.Add("", "", "", "TOTAL: " & TotalSug, "TOTAL: " & TotalReal)
+                        If lstCostosElegidos.RowCount > 0 Then
+                            lstCostosElegidos.Rows.Add("", "", "", "TOTAL: " & TotalSug, "TOTAL: " & TotalReal)
+                        End If
 
                     Catch ex As Exception
                         MessageBox.Show("ERROR! " & ex.Message, "", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -688,15 +698,17 @@ Public Class frmAdjuntarCostoPena
                     ' Sumador de Monto
 
                     For Each fila As DataGridViewRow In lstCostosElegidos.Rows
-                        TotalSug += Val(fila.Cells(3).Value)
-                        TotalReal += Val(fila.Cells(4).Value)
+                        TotalSug += Val(Replace(fila.Cells(3).Value, ",", "."))
+                        TotalReal += Val(Replace(fila.Cells(4).Value, ",", "."))
                     Next
 
-                    If lstCostosElegidos.RowCount > 1 Then
+                    If lstCostosElegidos.RowCount > 0 AndAlso Convert.ToString(lstCostosElegidos.Rows(lstCostosElegidos.RowCount - 1).Cells(3).Value).StartsWith("TOTAL") Then
                         lstCostosElegidos.Rows.Remove(lstCostosElegidos.Rows(lstCostosElegidos.RowCount - 1))
                     End If
 
-                    lstCostosElegidos.Rows.Add("", "", "", "TOTAL: " & TotalSug, "TOTAL: " & TotalReal)
+                    If lstCostosElegidos.RowCount > 0 Then
+                        lstCostosElegidos.Rows.Add("", "", "", "TOTAL: " & TotalSug, "TOTAL: " & TotalReal)
+                    End If
                 End If
 
         Else

@@ -120,18 +120,18 @@ Public Class frmCliente
         Dim costos As New List(Of Cliente)
 
         Dim item As ListViewItem
-        ' The combo text has the form "Codigo-Descripcion|Id" built in cargarComboCostos.
-        ' "A1-Flete|3" splits into A1, Flete and 3. A '-' inside the code or description adds
-        ' parts and shifts the Id index. Text typed without both separators throws on the missing
-        ' index.
-        Dim costo As String() = cboCostoEgreso.Text.Split(New Char() {"-", "|"})
+        ' The combo text has the form "Codigo-Descripcion|Id" built in cargarComboCostos, and the
+        ' cost is found by that text, so a '-' inside the code or description does no harm. Text
+        ' that names no cost adds nothing.
+        Dim costo As Costo = listaCostos.Find(Function(c) c.Codigo + "-" + c.Descripcion + "|" + c.Id.ToString() = cboCostoEgreso.Text)
+        If costo Is Nothing Then Return
 
         ' Cells go in the order Costo, Descripcion, Monto, Id to match diseñoListaCostosEgreso.
         ' The amount is taken from the text box as typed.
-        item = lstListaCostosEgreso.Items.Add(costo(0).Trim)
-        item.SubItems.Add(costo(1).Trim)
+        item = lstListaCostosEgreso.Items.Add(costo.Codigo)
+        item.SubItems.Add(costo.Descripcion)
         item.SubItems.Add(txtMontoEgreso.Text)
-        item.SubItems.Add(costo(2).Trim)
+        item.SubItems.Add(costo.Id.ToString())
         For i As Integer = 0 To lstLista.Items.Count - 1 Step 2
             lstLista.Items(i).BackColor = Color.LightBlue
         Next
@@ -142,12 +142,13 @@ Public Class frmCliente
         Dim costos As New List(Of Cliente)
 
         Dim item As ListViewItem
-        Dim costo As String() = cboCostoIngreso.Text.Split(New Char() {"-", "|"})
+        Dim costo As Costo = listaCostos.Find(Function(c) c.Codigo + "-" + c.Descripcion + "|" + c.Id.ToString() = cboCostoIngreso.Text)
+        If costo Is Nothing Then Return
 
-        item = lstListaCostosIngreso.Items.Add(costo(0).Trim)
-        item.SubItems.Add(costo(1).Trim)
+        item = lstListaCostosIngreso.Items.Add(costo.Codigo)
+        item.SubItems.Add(costo.Descripcion)
         item.SubItems.Add(txtMontoIngreso.Text)
-        item.SubItems.Add(costo(2).Trim)
+        item.SubItems.Add(costo.Id.ToString())
         For i As Integer = 0 To lstLista.Items.Count - 1 Step 2
             lstLista.Items(i).BackColor = Color.LightBlue
         Next
@@ -225,10 +226,12 @@ Public Class frmCliente
     Public Sub cargarComboCostos()
         Dim p As New pCosto
         listaCostos = p.ListarCostos()
-        ' Item(0) is read before any check, so an empty cost list throws here. The preset text
-        ' also skips the null-Codigo filter applied below.
-        cboCostoEgreso.Text = listaCostos.Item(0).Codigo + "-" + listaCostos.Item(0).Descripcion + "|" + listaCostos(0).Id.ToString()
-        cboCostoIngreso.Text = listaCostos.Item(0).Codigo + "-" + listaCostos.Item(0).Descripcion + "|" + listaCostos(0).Id.ToString()
+        ' The first cost is preset only when there is one. The preset text skips the null-Codigo
+        ' filter applied below.
+        If listaCostos.Count > 0 Then
+            cboCostoEgreso.Text = listaCostos.Item(0).Codigo + "-" + listaCostos.Item(0).Descripcion + "|" + listaCostos(0).Id.ToString()
+            cboCostoIngreso.Text = listaCostos.Item(0).Codigo + "-" + listaCostos.Item(0).Descripcion + "|" + listaCostos(0).Id.ToString()
+        End If
         For i As Integer = 0 To listaCostos.Count - 1
             ' Costs without a code are left out of both combos.
             If listaCostos.Item(i).Codigo IsNot Nothing Then
@@ -255,6 +258,8 @@ Public Class frmCliente
                 If eliminarSubSnum = True Then
                     lstLista.SelectedItems(0).Remove()
                     MessageBox.Show("Registro eliminado", "", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    ' Cleared so the next save inserts a new client.
+                    id = ""
                     'limpio campos
                     vaciarCampos()
                 Else
@@ -299,8 +304,8 @@ Public Class frmCliente
                     chkCanon.Checked = False
                 End If
 
-                ' JsonToListView leaves a cost list untouched when the stored value is empty. That
-                ' list can then still show rows from a previously selected client.
+                ' JsonToListView empties each cost list first, so no rows of a previously selected
+                ' client stay.
                 JsonToListView(lstLista.Items(lstLista.SelectedIndices(0)).SubItems(15).Text, lstListaCostosEgreso)
                 JsonToListView(lstLista.Items(lstLista.SelectedIndices(0)).SubItems(16).Text, lstListaCostosIngreso)
 
@@ -315,11 +320,11 @@ Public Class frmCliente
     ''' column order.
     ''' </summary>
     Public Sub JsonToListView(jsonStr As String, lstView As ListView)
-        ' An empty value returns before the clear, so the target list keeps its current rows.
-        ' Unparsable JSON and an empty array return after the clear and leave the list empty.
+        ' An empty value, unparsable JSON and an empty array all return after the clear and
+        ' leave the list empty.
+        lstView.Items.Clear()
         If String.IsNullOrEmpty(jsonStr) Then Return
 
-        lstView.Items.Clear()
         Dim jsonArray As JArray
         Try
             jsonArray = JArray.Parse(jsonStr)

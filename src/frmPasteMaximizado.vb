@@ -16,6 +16,7 @@ Public Class frmPasteMaximizado
             .Document.PrinterSettings.Copies = 1
             .ShowDialog()
         End With
+        objView.Dispose()
     End Sub
 
     Public Sub FrmPasteMaximizadoFormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed

@@ -37,6 +37,9 @@ Public Class pCliente
     End Sub
 
     Public Sub ingresarCliente(ByVal nuevoCliente As Cliente)
+        ' Drops rows an earlier listing, lookup or refused delete left in the "cliente" table, so
+        ' the count below is this name's alone.
+        ds.Reset()
         command.Connection = connGlobal
         command.Parameters.Clear()
         ' The duplicate check is an exact name match. A name that differs only in spacing is

@@ -51,7 +51,7 @@ Public Class pCostoRemitoPena
 		command.Connection = connGlobal
 			' Grouping by charge code returns each usual charge once, even when it appears on many
 			' delivery notes for this client and type.
-			command.CommandText = "Select C.descripcion As nom_costo, CR.id, CR.id_remito_pena,C.costo,C.id As id_costo,CR.monto_personalizado,C.codigo As codigo ,  R.sres, R.tipo from costo_remito_pena CR, costos_adicionales C, remito R where CR.id_costo=C.id And CR.id_remito_pena=R.id and R.tipo=@tipo And R.sres=@sres group by C.codigo"
+			command.CommandText = "Select C.descripcion As nom_costo, CR.id, CR.id_remito_pena,C.costo,C.id As id_costo,CR.monto_personalizado,C.codigo As codigo ,  R.sres, R.tipo from costo_remito_pena CR, costos_adicionales C, remito_pena R where CR.id_costo=C.id And CR.id_remito_pena=R.id and R.tipo=@tipo And R.sres=@sres group by C.codigo"
 			command.Parameters.Clear()
 			command.Parameters.AddWithValue("@tipo", rto.Tipo)
 			command.Parameters.AddWithValue("@sres", nomCliente)
@@ -78,9 +78,9 @@ Public Class pCostoRemitoPena
     Public Function obtenerCostosPorRemito(remito As Remito)
 		dataset.Reset()
 		command.Connection = connGlobal
-			command.CommandText = "select CR.id,C.descripcion as nom_costo, CR.id_remito,C.costo,C.id as id_costo,
-								CR.monto_personalizado,C.codigo as codigo from costo_remito CR, costos_adicionales C
-								where CR.id_costo=C.id and id_remito='" & remito.Id & "' " &
+			command.CommandText = "select CR.id,C.descripcion as nom_costo, CR.id_remito_pena,C.costo,C.id as id_costo,
+								CR.monto_personalizado,C.codigo as codigo from costo_remito_pena CR, costos_adicionales C
+								where CR.id_costo=C.id and id_remito_pena='" & remito.Id & "' " &
 										" group by id_costo"
 			da.SelectCommand = command
 			da.Fill(dataset, "costo_remito_pena")
@@ -89,7 +89,7 @@ Public Class pCostoRemitoPena
 			Dim costorto As New CostoRemito
 			costorto.Id = dataset.Tables("costo_remito_pena").Rows(item)("id")
 			costorto.Costo = dataset.Tables("costo_remito_pena").Rows(item)("nom_costo")
-			costorto.Remito = dataset.Tables("costo_remito_pena").Rows(item)("id_remito")
+			costorto.Remito = dataset.Tables("costo_remito_pena").Rows(item)("id_remito_pena")
 			costorto.Monto = dataset.Tables("costo_remito_pena").Rows(item)("costo")
 			costorto.IdCosto = dataset.Tables("costo_remito_pena").Rows(item)("id_costo")
 			costorto.CodigoCosto = dataset.Tables("costo_remito_pena").Rows(item)("codigo")

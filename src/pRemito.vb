@@ -66,7 +66,7 @@ Public Class pRemito
 		datos.Reset()
 
 		If (Not remito.Descripcion Is Nothing) Then
-			remito.Descripcion.Replace("'", "")
+			remito.Descripcion = remito.Descripcion.Replace("'", "")
 		End If
 		command.Parameters.Clear()
 		command.CommandText = "insert into remito (sres,folio,domicilio,destino,bultos,unidades,descripcion,fecha,dua,valor,cont,referencia,psto,hora_entrada," _
@@ -163,7 +163,7 @@ Public Class pRemito
 	End Function
 
 	Public Sub modificarRemito(ByVal remito As Remito)
-		remito.Descripcion.Replace("'", "")
+		remito.Descripcion = (remito.Descripcion & "").Replace("'", "")
 		Dim fechaFinalPallet As String = remito.Fecha.Year() & "-" & remito.Fecha.Month() & "-" & remito.Fecha.Day()
 		datos.Reset()
 		command.Connection = connGlobal
@@ -357,6 +357,7 @@ Public Class pRemito
 				remitoActual.UsoElevador = datos.Tables("consulta").Rows(i).Item("uso_elevador")
 				remitoActual.Valor = datos.Tables("consulta").Rows(i).Item("valor")
 				remitoActual.Factura = datos.Tables("consulta").Rows(i).Item("factura")
+				remitoActual.Empresa = datos.Tables("consulta").Rows(i).Item("empresa")
 				remitoActual.Estado = datos.Tables("consulta").Rows(i).Item("estado")
 				remitoActual.Sector = datos.Tables("consulta").Rows(i).Item("sector")
 				remitoActual.PapIng = datos.Tables("consulta").Rows(i).Item("pap_ing")

@@ -85,7 +85,7 @@ Public Class pRemitoPena
 
     Public Function ingresarRemito(ByVal remito As Remito)
 
-        remito.Descripcion.Replace("'", "")
+        remito.Descripcion = (remito.Descripcion & "").Replace("'", "")
         ' The date is built from its numeric parts, so the current culture's date format does not
         ' affect it. The parts are not zero padded: month 3, day 5 ends in "-3-5". Any time of day
         ' on Fecha is dropped.
@@ -103,9 +103,8 @@ Public Class pRemitoPena
         da.Fill(dataset, "remito_pena")
         connGlobal.Close()
 
-        ' The value returned is whatever obtenerUltimoId reads after the insert, which is the
-        ' largest id in remito_pena at that moment.
-        Return obtenerUltimoId()
+        ' The id that this insert got, which another client's insert in between can't change.
+        Return CInt(command.LastInsertedId)
 
     End Function
 
@@ -136,7 +135,7 @@ Public Class pRemitoPena
 
         ' The update writes every listed column from the object, so fields left at their defaults
         ' overwrite what is stored.
-        remito.Descripcion.Replace("'", "")
+        remito.Descripcion = (remito.Descripcion & "").Replace("'", "")
         Dim FechaDiaActual As String = remito.Fecha.Year & "-" & remito.Fecha.Month & "-" & remito.Fecha.Day
 
         dataset.Reset()
@@ -269,6 +268,7 @@ Public Class pRemitoPena
                 remito.UsoElevador = dataset.Tables("consulta").Rows(x).Item("uso_elevador")
                 remito.Valor = dataset.Tables("consulta").Rows(x).Item("valor")
                 remito.Factura = dataset.Tables("consulta").Rows(x).Item("factura")
+                remito.Empresa = dataset.Tables("consulta").Rows(x).Item("empresa")
                 remito.Sector = dataset.Tables("consulta").Rows(x).Item("sector")
                 remito.PapIng = dataset.Tables("consulta").Rows(x).Item("pap_ing")
                 remito.PapFracIng = dataset.Tables("consulta").Rows(x).Item("pap_frac_ing")
@@ -282,8 +282,8 @@ Public Class pRemitoPena
                 remito.Estado = dataset.Tables("consulta").Rows(x).Item("estado")
                 remito.OrdenCompra = dataset.Tables("consulta").Rows(x).Item("orden_compra")
                 remito.ComentarioActa = dataset.Tables("consulta").Rows(x).Item("comentario_acta")
-                ' This mapping does not read empresa or estado_facturacion, so those properties
-                ' keep their defaults on the returned notes.
+                ' This mapping does not read estado_facturacion, so that property keeps its
+                ' default on the returned notes.
                 lista.Add(remito)
             Next
         End If

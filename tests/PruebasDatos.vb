@@ -28,6 +28,8 @@ Public Class PruebasDatos
         Using d As New Dialogos()
             p.ingresarCliente(NuevoCliente("Ana Gómez", True, False))
             p.ingresarCliente(NuevoCliente("Anabel", False, True))
+            ' Rows the listing leaves behind don't count as a client of the new name.
+            p.ListarClientes("")
             p.ingresarCliente(NuevoCliente("Bruno", False, False))
             p.ingresarCliente(NuevoCliente("Anabel", False, False))
             Assert.Equal({"Ingreso exitoso", "Ingreso exitoso", "Ingreso exitoso", "Ya existe cliente con ese nombre"}, d.Mensajes.ToArray())
@@ -144,16 +146,16 @@ Public Class PruebasDatos
     <Fact>
     Public Sub CostoRemitoPena_inserta_actualiza_borra_y_usuales_por_cliente()
         Dim idCosto = NuevoCosto("Flete", "100", "1")
+        Dim idRemito As Integer = New pRemitoPena().ingresarRemito(NuevoRemito("Dora", "EGRESO"))
         Dim p As New pCostoRemitoPena
-        p.ingresarCostoRemito(3, New List(Of CostoRemito) From {New CostoRemito With {.IdCosto = idCosto, .MontoReal = "80"}})
-        Dim id As Integer = PruebaConBd.Sql("select id from costo_remito_pena where id_remito_pena=3")
-        p.ingresarCostoRemito(3, New List(Of CostoRemito) From {New CostoRemito With {.Id = id, .MontoReal = "85"}})
+        p.ingresarCostoRemito(idRemito, New List(Of CostoRemito) From {New CostoRemito With {.IdCosto = idCosto, .MontoReal = "80"}})
+        Dim id As Integer = PruebaConBd.Sql("select id from costo_remito_pena where id_remito_pena=" & idRemito)
+        p.ingresarCostoRemito(idRemito, New List(Of CostoRemito) From {New CostoRemito With {.Id = id, .MontoReal = "85"}})
         Assert.Equal("85", PruebaConBd.Sql("select monto_personalizado from costo_remito_pena where id=" & id))
         Assert.Equal(1L, PruebaConBd.Sql("select count(*) from costo_remito_pena"))
 
-        ' The usual costs join the DALROZA remito table on the note's id.
-        Call New pRemito().ingresarRemito(New Remito With {.Sres = "Dora", .Tipo = "EGRESO", .Descripcion = "", .Numero = "3"})
-        PruebaConBd.Sql("update remito set id=3")
+        ' The note's costs and the usual costs come from the PENA tables.
+        Assert.Equal("85", DirectCast(p.obtenerCostosPorRemito(New Remito With {.Id = idRemito}), List(Of CostoRemito)).Single().MontoReal)
         Assert.Equal("Flete", DirectCast(p.obtenerCostosUsualesPorCliente("Dora", New Remito With {.Tipo = "EGRESO"}), List(Of CostoRemito)).Single().Costo)
 
         p.eliminarCostoRemito(id)
@@ -168,6 +170,7 @@ Public Class PruebasDatos
         Assert.Equal(1, p.ingresarRemito(NuevoRemito("C", "EGRESO")))
         Dim conNumero = NuevoRemito("D", "EGRESO")
         conNumero.Numero = "40"
+        conNumero.Empresa = "ACME"
         Assert.Equal(40, p.ingresarRemito(conNumero))
         Assert.Equal(41, p.ingresarRemito(NuevoRemito("E", "EGRESO")))
 
@@ -176,9 +179,15 @@ Public Class PruebasDatos
         r.Numero = "40"
         r.Destino = "Puerto"
         r.ComentarioActa = "ok"
+        r.Descripcion = Nothing
         p.modificarRemito(r)
         Assert.Equal("Puerto", p.obtenerRemitoPorId("40", False).Destino)
-        Assert.Equal("ok", p.obtenerRemitos("40", "", "", "2000-1-1", "2100-1-1", "EGRESO")(0).ComentarioActa)
+        Dim deLista As Remito = p.obtenerRemitos("40", "", "", "2000-1-1", "2100-1-1", "EGRESO")(0)
+        Assert.Equal("ok", deLista.ComentarioActa)
+        ' A note from the list keeps its company when saved.
+        deLista.Numero = "40"
+        p.modificarRemito(deLista)
+        Assert.Equal("ACME", p.obtenerRemitoPorId("40", False).Empresa)
 
         p.eliminarRemito(1, "EGRESO")
         Assert.Equal("A", p.obtenerRemitoPorId("1", False).Sres)
@@ -237,7 +246,9 @@ Public Class PruebasDatos
     <Fact>
     Public Sub RemitoPena_ingresa_modifica_lista_y_actualiza()
         Dim p As New pRemitoPena
-        Assert.Equal(1, p.ingresarRemito(NuevoRemito("12-345", "EGRESO")))
+        Dim conEmpresa = NuevoRemito("12-345", "EGRESO")
+        conEmpresa.Empresa = "ACME"
+        Assert.Equal(1, p.ingresarRemito(conEmpresa))
         Assert.Equal(2, p.ingresarRemito(NuevoRemito("Bruno", "INGRESO")))
         Dim r As Remito = p.obtenerRemitoPorId("1")
         Assert.Equal("12345", r.Sres)
@@ -245,6 +256,9 @@ Public Class PruebasDatos
         r.ComentarioActa = "visto"
         p.modificarRemito(r)
         Assert.Equal("P-9", p.obtenerRemitoPorId("1").Pedido)
+        ' A note from the list keeps its company when saved.
+        p.modificarRemito(DirectCast(p.obtenerRemitos("", "", "", "", "", "DESDEADJUNTARCOSTO"), List(Of Remito)).Single(Function(x) x.Id = 1))
+        Assert.Equal("ACME", p.obtenerRemitoPorId("1").Empresa)
         Assert.Equal({2, 1}, DirectCast(p.obtenerRemitos("", "", "", "", "", "DESDEADJUNTARCOSTO"), List(Of Remito)).Select(Function(x) x.Id).OrderByDescending(Function(x) x).ToArray())
         Assert.Equal("Bruno", p.obtenerRemitos("", "Bru", "", "2000-1-1", "2100-1-1", "INGRESO")(0).Sres)
         Assert.Equal(1, p.obtenerRemitosPorValor("sres", "123")(0).Id)

@@ -196,6 +196,48 @@ Public Class PruebasPantallas
     End Sub
 
     <Fact>
+    Public Sub Clientes_costos_por_defecto_seleccion_y_alta_tras_baja()
+        ' With no catalogue costs the screen still opens.
+        Dim vacio As New frmCliente
+        vacio.Show()
+        Assert.True(vacio.Visible)
+        vacio.Close()
+        Dim idLargo = PruebasDatos.NuevoCosto("Flete-largo", "10", "3")
+        PruebaConBd.Sql("insert into cliente (nombre, almacenaje, canon, costos_personalizados_egreso, costos_personalizados_ingreso) values ('Sin costos', '0', '0', '', '')")
+        Dim f As New frmCliente
+        f.Show()
+        ' A '-' in the description keeps the cost's code, description and id; text naming no cost adds nothing.
+        f.cboCostoEgreso.Text = "3-Flete-largo|" & idLargo
+        f.txtMontoEgreso.Text = "15"
+        f.cmdAgregarEgreso.PerformClick()
+        Assert.Equal({"3", "Flete-largo", "15", idLargo.ToString()}, f.lstListaCostosEgreso.Items(0).SubItems.Cast(Of ListViewItem.ListViewSubItem)().Select(Function(s) s.Text).ToArray())
+        f.cboCostoIngreso.Text = "xyz"
+        f.cmdAgregarIngreso.PerformClick()
+        Assert.Empty(f.lstListaCostosIngreso.Items)
+
+        Dim elegir = Sub(nombre As String)
+                         f.lstLista.Items.Cast(Of ListViewItem)().Single(Function(i) i.SubItems(1).Text = nombre).Selected = True
+                         f.cmdModificar.PerformClick()
+                     End Sub
+        Using New Dialogos("Yes")
+            f.txtNombre.Text = "Con costos"
+            f.cmdIngresar.PerformClick()
+            elegir("Con costos")
+            Assert.Single(f.lstListaCostosEgreso.Items)
+            ' A client with no stored costs shows none of the previous client's.
+            elegir("Sin costos")
+            Assert.Empty(f.lstListaCostosEgreso.Items)
+            ' After deleting the selected client, a save inserts a new one.
+            f.cmdEliminar.PerformClick()
+            f.txtNombre.Text = "Nuevo"
+            f.cmdIngresar.PerformClick()
+        End Using
+        Assert.Null(New pCliente().obtenerCliente("Sin costos"))
+        Assert.NotNull(New pCliente().obtenerCliente("Nuevo"))
+        f.Close()
+    End Sub
+
+    <Fact>
     Public Sub SoloNumeros_deja_digitos_y_borrar()
         Dim u As New Utilidades
         Assert.Equal({48S, 57S, 8S, 0S, 0S, 0S}, {Asc("0"c), Asc("9"c), 8, Asc("a"c), Asc("-"c), Asc(" "c)}.Select(Function(k) u.SoloNumeros(k)).ToArray())
@@ -205,7 +247,7 @@ Public Class PruebasPantallas
     ''' Saves two costs on a note (one by the list, one by its code and Enter), then sends it from a
     ''' new screen, as a user who comes back to the note does.
     ''' </summary>
-    Private Sub AdjuntarYEnviar(Of T As Form)(ByVal sistema As String, ByVal tablaCostos As String, ByVal agregarDeLista As Action(Of ListView), ByVal estado As Func(Of String))
+    Private Sub AdjuntarYEnviar(Of T As Form)(ByVal sistema As String, ByVal tablaCostos As String, ByVal agregarDeLista As Action(Of ListView), ByVal estado As Func(Of String), ByVal otroRemito As Action)
         sistemaRemito = sistema
         PruebasDatos.NuevoCosto("Flete", "100", "1")
         PruebasDatos.NuevoCosto("Estiba", "50,5", "2")
@@ -217,13 +259,32 @@ Public Class PruebasPantallas
             Dim f As Form = Activator.CreateInstance(Of T)()
             Buscar(Of ComboBox)(f, "cboRemito").Text = "1"
             f.Show()
+            Dim grilla = Buscar(Of DataGridView)(f, "lstCostosElegidos")
+            Dim filas = Function() grilla.Rows.Cast(Of DataGridViewRow)().Select(Function(x) x.Cells(2).Value & "|" & x.Cells(4).Value).ToArray()
+            Evento(grilla, "OnColumnHeaderMouseClick", New DataGridViewCellMouseEventArgs(1, -1, 0, 0, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)))
             agregarDeLista(Buscar(Of ListView)(f, "lstLista"))
             Dim codigo = Buscar(Of TextBox)(f, "txtCodigoCosto")
+            ' A code that is not a number adds nothing and stays for correction.
+            codigo.Text = "x"
+            Evento(codigo, "OnKeyDown", New KeyEventArgs(Keys.Enter))
+            Assert.Equal("x", codigo.Text)
             codigo.Text = "2"
             Evento(codigo, "OnKeyDown", New KeyEventArgs(Keys.Enter))
             Assert.Equal("", codigo.Text)
+            ' The decimal comma counts, and deleting the selected total row only rebuilds it.
+            Assert.Equal({"Flete|100", "Estiba|50,5", "|TOTAL: 150,5"}, filas())
+            grilla.ClearSelection()
+            grilla.Rows(2).Selected = True
+            Buscar(Of Button)(f, "button1").PerformClick()
+            Assert.Equal({"Flete|100", "Estiba|50,5", "|TOTAL: 150,5"}, filas())
             Buscar(Of Button)(f, "cmdActualizar").PerformClick()
             Assert.Contains("Se adjuntaron correctamente los costos", d.Mensajes)
+            ' Note 2 is not in the list: typing its number loads it, and saving stores nothing.
+            otroRemito()
+            Buscar(Of ComboBox)(f, "cboRemito").Text = "2"
+            Buscar(Of Button)(f, "cmdActualizar").PerformClick()
+            Assert.Equal("Carla", Buscar(Of Label)(f, "lblCte").Text)
+            Assert.Empty(filas())
             f.Close()
             Assert.Equal(2L, PruebaConBd.Sql("select count(*) from " & tablaCostos))
             Dim texto = TextoPdf(archivo)
@@ -235,10 +296,27 @@ Public Class PruebasPantallas
             f = Activator.CreateInstance(Of T)()
             Buscar(Of ComboBox)(f, "cboRemito").Text = "1"
             f.Show()
+            grilla = Buscar(Of DataGridView)(f, "lstCostosElegidos")
+            Assert.Equal({"Flete|100", "Estiba|50,5", "|TOTAL: 150,5"}, filas())
+            ' A mail that can't go out leaves the note unsent.
+            diNotificacionAdjuntoCosto = "no es una direccion"
             Buscar(Of Button)(f, "cmdGenerar").PerformClick()
+            diNotificacionAdjuntoCosto = "facturacion@remitos.example"
+            Assert.Contains("Destinatarios no válidos", d.Mensajes)
+            Assert.Equal("", estado())
+            Buscar(Of Button)(f, "cmdGenerar").PerformClick()
+            Assert.Equal("ENVIADO_OF", estado())
+
+            ' Deleting the saved costs one by one leaves no total row behind.
+            For i = 1 To 2
+                grilla.ClearSelection()
+                grilla.Rows(0).Selected = True
+                Buscar(Of Button)(f, "button1").PerformClick()
+            Next
+            Assert.Empty(filas())
+            Assert.Equal(0L, PruebaConBd.Sql("select count(*) from " & tablaCostos))
             f.Close()
         End Using
-        Assert.Equal("ENVIADO_OF", estado())
         Dim nuevo = Directory.GetFiles(CarpetaCorreo()).OrderBy(Function(x) File.GetLastWriteTime(x)).Last()
         Assert.Equal(correos + 1, Directory.GetFiles(CarpetaCorreo()).Length)
         Dim correo = File.ReadAllText(nuevo)
@@ -251,15 +329,20 @@ Public Class PruebasPantallas
         Call New pRemito().ingresarRemito(PruebasDatos.NuevoRemito("Ana", "INGRESO"))
         AdjuntarYEnviar(Of frmAdjuntarCosto)("DALROZA", "costo_remito",
             Sub(lista) Evento(lista, "OnDoubleClick", EventArgs.Empty),
-            Function() New pRemito().obtenerRemitoPorId("1", False).Estado)
+            Function() New pRemito().obtenerRemitoPorId("1", False).Estado,
+            Sub() Call New pRemito().ingresarRemito(PruebasDatos.NuevoRemito("Carla", "INGRESO")))
     End Sub
 
     <Fact>
     Public Sub Adjuntar_costos_PENA_guarda_escribe_pdf_y_envia()
         Call New pRemitoPena().ingresarRemito(PruebasDatos.NuevoRemito("Bruno", "EGRESO"))
+        Call New pRemito().ingresarRemito(PruebasDatos.NuevoRemito("Ana", "INGRESO"))
         AdjuntarYEnviar(Of frmAdjuntarCostoPena)("PENA", "costo_remito_pena",
             Sub(lista) Evento(lista, "OnKeyDown", New KeyEventArgs(Keys.Enter)),
-            Function() New pRemitoPena().obtenerRemitoPorId("1").Estado)
+            Function() New pRemitoPena().obtenerRemitoPorId("1").Estado,
+            Sub() Call New pRemitoPena().ingresarRemito(PruebasDatos.NuevoRemito("Carla", "EGRESO")))
+        ' The DALROZA note with the same number keeps its state.
+        Assert.Equal("", New pRemito().obtenerRemitoPorId("1", False).Estado)
     End Sub
 
     <Fact>
@@ -268,7 +351,8 @@ Public Class PruebasPantallas
         Dim r As New Remito With {.Id = 1, .Estado = "ENVIADO_OF"}
         Using d As New Dialogos()
             Assert.False(New EnvioMail().enviarMail("no es una direccion", "", "", "", "Asunto", "Texto", r))
-            Assert.Equal({"Destinatarios no válidos"}, d.Mensajes.ToArray())
+            Assert.False(New EnvioMail().enviarMail("", "", "", "", "Asunto", "Texto", r))
+            Assert.Equal({"Destinatarios no válidos", "Destinatarios no válidos"}, d.Mensajes.ToArray())
         End Using
         Assert.Equal("", New pRemito().obtenerRemitoPorId("1", False).Estado)
     End Sub
