@@ -61,6 +61,10 @@ Public Class EnvioMail
             enviarMail = False
         Finally
             ' Closes the attachment, so the note's PDF can be written again, and the connection.
+            ' Under Mono the message's Dispose leaves its attachments open, so each one is closed.
+            For Each adjuntoCorreo As System.Net.Mail.Attachment In correo.Attachments
+                adjuntoCorreo.Dispose()
+            Next
             correo.Dispose()
             smtp.Dispose()
         End Try

@@ -241,6 +241,10 @@ Public Partial Class frmAdjuntarCosto
 			Try
 				'-------PRIMERO SE HACE TODO EL PROCESO PARA SACAR EL PDF----------
 				pcr.ingresarCostoRemito(cboRemito.Text, listaCostoRemito)
+				' Reloaded, so the stored rows carry their ids and a later save updates them instead
+				' of storing them again.
+				lstCostosElegidos.Rows.Clear()
+				cargarListaCostosAdjuntos(pcr.obtenerCostosPorRemito(r), False)
 
 				'-------- SE ACTUALIZA DE FACTURACION SI ESTA EN TRUE
 				If actualizarEnviadoFacturacion Then

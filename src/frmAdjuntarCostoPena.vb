@@ -193,6 +193,10 @@ Public Class frmAdjuntarCostoPena
             Try
                 ' Ingresar el costo y el remito al que corresponde
                 pCostoRemito.ingresarCostoRemito(cboRemito.Text, listaCostoRemito)
+                ' Reloaded, so the stored rows carry their ids and a later save updates them instead
+                ' of storing them again.
+                lstCostosElegidos.Rows.Clear()
+                cargarListaCostosAdjuntos(pCostoRemito.obtenerCostosPorRemito(r), False)
 
                 If actualizarEnviadoFacturacion Then
                     ' Estado is set before crearPDF, so the PDF receives the updated remito.

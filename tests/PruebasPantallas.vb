@@ -259,6 +259,8 @@ Public Class PruebasPantallas
             Dim f As Form = Activator.CreateInstance(Of T)()
             Buscar(Of ComboBox)(f, "cboRemito").Text = "1"
             f.Show()
+            ' Picked from the list too, as a user does.
+            Buscar(Of ComboBox)(f, "cboRemito").SelectedIndex = 0
             Dim grilla = Buscar(Of DataGridView)(f, "lstCostosElegidos")
             Dim filas = Function() grilla.Rows.Cast(Of DataGridViewRow)().Select(Function(x) x.Cells(2).Value & "|" & x.Cells(4).Value).ToArray()
             Evento(grilla, "OnColumnHeaderMouseClick", New DataGridViewCellMouseEventArgs(1, -1, 0, 0, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)))
@@ -279,6 +281,9 @@ Public Class PruebasPantallas
             Assert.Equal({"Flete|100", "Estiba|50,5", "|TOTAL: 150,5"}, filas())
             Buscar(Of Button)(f, "cmdActualizar").PerformClick()
             Assert.Contains("Se adjuntaron correctamente los costos", d.Mensajes)
+            ' A second save updates the stored rows instead of storing them again.
+            Buscar(Of Button)(f, "cmdActualizar").PerformClick()
+            Assert.Equal(2L, PruebaConBd.Sql("select count(*) from " & tablaCostos))
             ' Note 2 is not in the list: typing its number loads it, and saving stores nothing.
             otroRemito()
             Buscar(Of ComboBox)(f, "cboRemito").Text = "2"
@@ -306,6 +311,8 @@ Public Class PruebasPantallas
             Assert.Equal("", estado())
             Buscar(Of Button)(f, "cmdGenerar").PerformClick()
             Assert.Equal("ENVIADO_OF", estado())
+            ' The sent PDF is closed again, so it can be written anew.
+            File.Open(archivo, FileMode.Open, FileAccess.ReadWrite, FileShare.None).Dispose()
 
             ' Deleting the saved costs one by one leaves no total row behind.
             For i = 1 To 2
