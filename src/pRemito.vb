@@ -1,7 +1,6 @@
 Imports MySql.Data
 Imports MySql.Data.MySqlClient
 Imports System.IO.File
-Imports Chilkat
 
 ''' <summary>
 ''' Data access for the remito table. One command, one adapter and one DataSet are shared by all
