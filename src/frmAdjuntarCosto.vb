@@ -28,7 +28,7 @@ Public Partial Class frmAdjuntarCosto
 		'Cargo combo de remitos
 		Dim pRemito As pRemito = New pRemito
 		
-		listaRemitos = DirectCast(pRemito.obtenerRemitos("", "", "", "", "", "DESDEADJUNTARCOSTO"), List(Of Remito))
+		listaRemitos = pRemito.obtenerRemitos("", "", "", "", "", "DESDEADJUNTARCOSTO")
 
 		disenoLista()
 		
@@ -116,7 +116,7 @@ Public Partial Class frmAdjuntarCosto
 
 		Dim listaCostos = New List(Of Costo)
 		Dim pCosto = New pCosto
-		listaCostos = DirectCast(pCosto.ListarCostos, List(Of Costo))
+		listaCostos = pCosto.ListarCostos
 
 		For i As Integer = 0 To listaCostos.Count - 1
 			fila = lstLista.Items.Add(listaCostos.Item(i).Id)
@@ -261,7 +261,7 @@ Public Partial Class frmAdjuntarCosto
 				Dim nombreArchivo As String
 
 				' The returned file name is handed to enviarMail below.
-				nombreArchivo = CType(generacionPDF.crearPDF(r, listaCostoRemito), String)
+				nombreArchivo = generacionPDF.crearPDF(r, listaCostoRemito)
 
 				If envioMail Then
 					Dim correo As EnvioMail = New EnvioMail
@@ -401,7 +401,7 @@ Public Partial Class frmAdjuntarCosto
 			Dim pCostoRemito As pCostoRemito = New pCostoRemito
 			Dim listaCostosRemitos As New List(Of CostoRemito)
 			Dim pRemito As pRemito = New pRemito
-			r = DirectCast(obtenerRemito(), Remito)
+			r = obtenerRemito()
 
 			lblCte.Text = r.Sres
 			If r.Estado = "ENVIADO_OF" Then
@@ -422,7 +422,7 @@ Public Partial Class frmAdjuntarCosto
 						Dim pc As pCliente = New pCliente
 						Dim c = New Cliente
 						Dim listaCostos = New List(Of Costo)
-						c = DirectCast(pc.obtenerCliente(r.Sres), Cliente)
+						c = pc.obtenerCliente(r.Sres)
 						' Only INGRESO and EGRESO pick a list. Any other type leaves it empty and
 						' shows the not-found message.
 						If r.Tipo = "INGRESO" Then
@@ -560,7 +560,7 @@ Public Partial Class frmAdjuntarCosto
 
 	Public Sub verRemito()
 
-		r = DirectCast(obtenerRemito(), Remito)
+		r = obtenerRemito()
 
 		If cboRemito.Text <> "" Then
 
@@ -575,7 +575,7 @@ Public Partial Class frmAdjuntarCosto
 				frmRemito.txtDestino.Text = r.Destino
 				frmRemito.txtDomicilio.Text = r.Domicilio
 				frmRemito.txtDua.Text = r.Dua
-				frmRemito.txtFecha.Value = Convert.ToDateTime(r.Fecha)
+				frmRemito.txtFecha.Value = r.Fecha
 				frmRemito.txtBultos.Text = r.Bultos
 				frmRemito.txtHabilitacion.Text = r.Habilitacion
 				frmRemito.txtHoraEntrada.Text = r.HoraEntrada
@@ -662,7 +662,7 @@ Public Partial Class frmAdjuntarCosto
 			' A cost is added only when a numeric code resolves to one with a non-empty Codigo. The
 			' box is cleared only then, so a miss leaves the typed code in place.
 			If IsNumeric(txtCodigoCosto.Text) Then
-				costoSeleccionado = DirectCast(pCosto.obtenerCostosPorCodigo(CInt(txtCodigoCosto.Text)), Costo)
+				costoSeleccionado = pCosto.obtenerCostosPorCodigo(CInt(txtCodigoCosto.Text))
 				If costoSeleccionado IsNot Nothing Then
 					If costoSeleccionado.Codigo <> "" Then
 
@@ -687,7 +687,7 @@ Public Partial Class frmAdjuntarCosto
 		If chkPendientesEnviar.Checked Then
 			listaRemitos = pRemito.obtenerRemitosSinEnviar()
 		Else
-			listaRemitos = DirectCast(pRemito.obtenerRemitos("", "", "", "", "", "DESDEADJUNTARCOSTO"), List(Of Remito))
+			listaRemitos = pRemito.obtenerRemitos("", "", "", "", "", "DESDEADJUNTARCOSTO")
 		End If
 
 		cargarCombo()

@@ -580,9 +580,7 @@ Public Class frmAdjuntarCostoPena
                 My.Forms.frmRemitoPena.txtDestino.Text = r.Destino
                 My.Forms.frmRemitoPena.txtDomicilio.Text = r.Domicilio
                 My.Forms.frmRemitoPena.txtDua.Text = r.Dua
-                ' Convert.ToDateTime parses r.Fecha with the current culture (es-ES after load).
-                ' An unparseable date throws and is caught below.
-                My.Forms.frmRemitoPena.txtFecha.Value = Convert.ToDateTime(r.Fecha)
+                My.Forms.frmRemitoPena.txtFecha.Value = r.Fecha
                 My.Forms.frmRemitoPena.txtBultos.Text = r.Bultos
                 My.Forms.frmRemitoPena.txtHabilitacion.Text = r.Habilitacion
                 My.Forms.frmRemitoPena.txtHoraEntrada.Text = r.HoraEntrada

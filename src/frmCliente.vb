@@ -333,8 +333,6 @@ Public Class frmCliente
         End Try
         If jsonArray.Count = 0 Then Return
 
-        Dim jsonObj = CType(jsonArray(0), JObject)
-
         For Each jToken In jsonArray
             Dim jObj = CType(jToken, JObject)
             Dim item As New ListViewItem

@@ -36,6 +36,6 @@ Public Class frmPasteMaximizado
 
     Private Sub printDocument1_PrintPage(sender As Object, e As System.Drawing.Printing.PrintPageEventArgs) Handles printDocument1.PrintPage
         Dim objImpresion As New Impresion
-        objImpresion.imprimirPaste(txtPasteMaximizado.Text, CType(e, System.Drawing.Printing.PrintPageEventArgs))
+        objImpresion.imprimirPaste(txtPasteMaximizado.Text, e)
     End Sub
 End Class

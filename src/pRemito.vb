@@ -120,7 +120,7 @@ Public Class pRemito
 		agregarParametro("@tonelada", remito.Tonelada)
 		agregarParametro("@mes", remito.Mes)
 		agregarParametro("@kilos", remito.Kilos)
-		agregarParametro("@numero", CStr(numeroAInsertar))
+		agregarParametro("@numero", numeroAInsertar)
 		agregarParametro("@tipo", remito.Tipo)
 		agregarParametro("@comentario_acta", remito.ComentarioActa)
 
@@ -549,7 +549,7 @@ Public Class pRemito
 		command.Connection = connGlobal
 		command.Parameters.Clear()
 		command.CommandText = " delete from remito where numero=@numero and tipo=@tipo"
-		agregarParametro("@numero", CStr(numero))
+		agregarParametro("@numero", numero)
 		agregarParametro("@tipo", tipo)
 		da.SelectCommand = command
 		da.Fill(datos, "remito")
@@ -772,7 +772,7 @@ Public Class pRemito
 		command.Parameters.Clear()
 		command.CommandText = "update remito set estado=@estado where numero =@id"
 		agregarParametro("@estado", remito.Estado)
-		agregarParametro("@id", CStr(remito.Id))
+		agregarParametro("@id", remito.Id)
 		da.SelectCommand = command
 
 		da.Fill(datos, "provisorio")
@@ -791,7 +791,7 @@ Public Class pRemito
 		command.Connection = connGlobal
 		command.Parameters.Clear()
 		command.CommandText = "update remito set estado_facturacion='FACTURADO' where numero =@id"
-		agregarParametro("@id", CStr(remito.Id))
+		agregarParametro("@id", remito.Id)
 		da.SelectCommand = command
 
 		da.Fill(datos, "remito")
@@ -811,7 +811,7 @@ Public Class pRemito
 		command.CommandText = "update remito set factura=@factura ,folio=@folio where numero =@id"
 		agregarParametro("@factura", remito.Factura)
 		agregarParametro("@folio", remito.Folio)
-		agregarParametro("@id", CStr(remito.Id))
+		agregarParametro("@id", remito.Id)
 		da.SelectCommand = command
 		da.Fill(datos, "remito")
 		datos.Reset()
