@@ -1,7 +1,7 @@
 Public Class frmActa
     Private Sub txtGenerar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdGenerar.Click
         Cursor.Current = Cursors.WaitCursor
-        Dim rem0 As Remito = New Remito
+        Dim rem0 As Remito
         ' Any value other than "DALROZA" uses the Pena note system.
         If sistemaRemito = "DALROZA" Then
 

@@ -400,7 +400,6 @@ Public Partial Class frmAdjuntarCosto
 
 			Dim pCostoRemito As pCostoRemito = New pCostoRemito
 			Dim listaCostosRemitos As New List(Of CostoRemito)
-			Dim pRemito As pRemito = New pRemito
 			r = obtenerRemito()
 
 			lblCte.Text = r.Sres

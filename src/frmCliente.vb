@@ -117,8 +117,6 @@ Public Class frmCliente
     End Sub
 
     Public Sub listarCostosEgreso()
-        Dim costos As New List(Of Cliente)
-
         Dim item As ListViewItem
         ' The combo text has the form "Codigo-Descripcion|Id" built in cargarComboCostos, and the
         ' cost is found by that text, so a '-' inside the code or description does no harm. Text
@@ -139,8 +137,6 @@ Public Class frmCliente
     End Sub
 
     Public Sub listarCostosIngreso()
-        Dim costos As New List(Of Cliente)
-
         Dim item As ListViewItem
         Dim costo As Costo = listaCostos.Find(Function(c) c.Codigo + "-" + c.Descripcion + "|" + c.Id.ToString() = cboCostoIngreso.Text)
         If costo Is Nothing Then Return
@@ -203,7 +199,6 @@ Public Class frmCliente
 
     Public Sub FrmClienteLoad(sender As Object, e As EventArgs) Handles MyBase.Load
 
-        Dim utilidades As New Utilidades
         ' Column layouts must exist before rows are listed. ListViewToJson also takes its keys
         ' from the columns.
         diseñoListaCostosEgreso()
@@ -365,31 +360,21 @@ Public Class frmCliente
         lstListaCostosIngreso.Items.Clear()
     End Sub
     Public Sub TxtNombreTextChanged(sender As Object, e As EventArgs) Handles txtNombre.TextChanged
-        Dim nombre As String
         ' Only leading whitespace is removed; trailing spaces stay in the name and in the
         ' duplicate check.
-        nombre = txtNombre.Text.TrimStart()
-        txtNombre.Text = nombre
+        txtNombre.Text = txtNombre.Text.TrimStart()
     End Sub
     Public Sub TxtMailTextChanged(sender As Object, e As EventArgs) Handles txtMail.TextChanged
-        Dim mail As String
-        mail = txtMail.Text.TrimStart()
-        txtMail.Text = mail
+        txtMail.Text = txtMail.Text.TrimStart()
     End Sub
     Public Sub TxtDireccionTextChanged(sender As Object, e As EventArgs) Handles txtDireccion.TextChanged
-        Dim direccion As String
-        direccion = txtDireccion.Text.TrimStart()
-        txtDireccion.Text = direccion
+        txtDireccion.Text = txtDireccion.Text.TrimStart()
     End Sub
     Public Sub TxtTelefonoTextChanged(sender As Object, e As EventArgs) Handles txtTelefono.TextChanged
-        Dim telefono As String
-        telefono = txtTelefono.Text.TrimStart()
-        txtTelefono.Text = telefono
+        txtTelefono.Text = txtTelefono.Text.TrimStart()
     End Sub
     Public Sub TxtBuscarTextChanged(sender As Object, e As EventArgs) Handles txtBuscar.TextChanged
-        Dim buscar As String
-        buscar = txtBuscar.Text.TrimStart()
-        txtBuscar.Text = buscar
+        txtBuscar.Text = txtBuscar.Text.TrimStart()
     End Sub
 
     Private Sub lstLista_DoubleClick(sender As Object, e As EventArgs) Handles lstLista.DoubleClick

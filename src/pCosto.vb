@@ -109,7 +109,6 @@ Public Class pCosto
 	''' obtenerMontoCostosPorRemito uses.
 	''' </summary>
 	Public Function obtenerCostos()
-		Dim r As New Remito
 		ds.Reset()
 		command.Connection = connGlobal
 		command.CommandText = "select DISTINCT descripcion from costos_adicionales order by descripcion"
@@ -129,7 +128,6 @@ Public Class pCosto
 	End Function
 
 	Public Function obtenerCostosAgrupados()
-		Dim r As New Remito
 		ds.Reset()
 		command.Connection = connGlobal
 		' This groups by ordinal but selects descripcion, so it returns one row per ordinal, with

@@ -96,7 +96,6 @@ Public Class pCostoPena
 	End Sub
 
 	Public Function obtenerCostos()
-		Dim r As New Remito
 		ds.Reset()
 		command.Connection = connGlobal
 		command.CommandText = "select DISTINCT descripcion from costos_adicionales order by descripcion"
@@ -116,7 +115,6 @@ Public Class pCostoPena
 	End Function
 
 	Public Function obtenerCostosAgrupados()
-		Dim r As New Remito
 		ds.Reset()
 		command.Connection = connGlobal
 		command.CommandText = "select DISTINCT descripcion from costos_adicionales group by ordinal order by descripcion"
