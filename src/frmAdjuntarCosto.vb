@@ -586,7 +586,7 @@ Public Partial Class frmAdjuntarCosto
 				frmRemito.txtNombre.Text = r.Nombre
 				frmRemito.txtPersonal.Text = r.Personal
 				frmRemito.txtPersonalCarga.Text = r.PersonalCarga
-				frmRemito.txtPersolanPiso.Text = r.PersonalPiso
+				frmRemito.txtPersonalPiso.Text = r.PersonalPiso
 				frmRemito.txtPsto.Text = r.Psto
 				frmRemito.txtReferencia.Text = r.Referencia
 				frmRemito.txtRemolque.Text = r.Remolque

@@ -592,7 +592,7 @@ Public Class frmAdjuntarCostoPena
                 My.Forms.frmRemitoPena.txtNombre.Text = r.Nombre
                 My.Forms.frmRemitoPena.txtPersonal.Text = r.Personal
                 My.Forms.frmRemitoPena.txtPersonalCarga.Text = r.PersonalCarga
-                My.Forms.frmRemitoPena.txtPersolanPiso.Text = r.PersonalPiso
+                My.Forms.frmRemitoPena.txtPersonalPiso.Text = r.PersonalPiso
                 My.Forms.frmRemitoPena.txtPsto.Text = r.Psto
                 My.Forms.frmRemitoPena.txtReferencia.Text = r.Referencia
                 My.Forms.frmRemitoPena.txtRemolque.Text = r.Remolque

@@ -62,8 +62,8 @@ Partial Class frmRemito
         Me.txtHoraSalida = New System.Windows.Forms.TextBox()
         Me.lblPersonalCarga = New System.Windows.Forms.Label()
         Me.txtPersonalCarga = New System.Windows.Forms.TextBox()
-        Me.lblPersolanPiso = New System.Windows.Forms.Label()
-        Me.txtPersolanPiso = New System.Windows.Forms.TextBox()
+        Me.lblPersonalPiso = New System.Windows.Forms.Label()
+        Me.txtPersonalPiso = New System.Windows.Forms.TextBox()
         Me.lblTrasbordo = New System.Windows.Forms.Label()
         Me.txtTrasbordo = New System.Windows.Forms.TextBox()
         Me.lblElevador = New System.Windows.Forms.Label()
@@ -422,21 +422,21 @@ Partial Class frmRemito
         Me.txtPersonalCarga.Size = New System.Drawing.Size(170, 20)
         Me.txtPersonalCarga.TabIndex = 39
         '
-        'lblPersolanPiso
+        'lblPersonalPiso
         '
-        Me.lblPersolanPiso.AutoSize = True
-        Me.lblPersolanPiso.Location = New System.Drawing.Point(612, 183)
-        Me.lblPersolanPiso.Name = "lblPersolanPiso"
-        Me.lblPersolanPiso.Size = New System.Drawing.Size(106, 13)
-        Me.lblPersolanPiso.TabIndex = 40
-        Me.lblPersolanPiso.Text = "Personal piso"
+        Me.lblPersonalPiso.AutoSize = True
+        Me.lblPersonalPiso.Location = New System.Drawing.Point(612, 183)
+        Me.lblPersonalPiso.Name = "lblPersonalPiso"
+        Me.lblPersonalPiso.Size = New System.Drawing.Size(106, 13)
+        Me.lblPersonalPiso.TabIndex = 40
+        Me.lblPersonalPiso.Text = "Personal piso"
         '
-        'txtPersolanPiso
+        'txtPersonalPiso
         '
-        Me.txtPersolanPiso.Location = New System.Drawing.Point(722, 180)
-        Me.txtPersolanPiso.Name = "txtPersolanPiso"
-        Me.txtPersolanPiso.Size = New System.Drawing.Size(170, 20)
-        Me.txtPersolanPiso.TabIndex = 41
+        Me.txtPersonalPiso.Location = New System.Drawing.Point(722, 180)
+        Me.txtPersonalPiso.Name = "txtPersonalPiso"
+        Me.txtPersonalPiso.Size = New System.Drawing.Size(170, 20)
+        Me.txtPersonalPiso.TabIndex = 41
         '
         'lblTrasbordo
         '
@@ -774,8 +774,8 @@ Partial Class frmRemito
         Me.Controls.Add(Me.txtHoraSalida)
         Me.Controls.Add(Me.lblPersonalCarga)
         Me.Controls.Add(Me.txtPersonalCarga)
-        Me.Controls.Add(Me.lblPersolanPiso)
-        Me.Controls.Add(Me.txtPersolanPiso)
+        Me.Controls.Add(Me.lblPersonalPiso)
+        Me.Controls.Add(Me.txtPersonalPiso)
         Me.Controls.Add(Me.lblTrasbordo)
         Me.Controls.Add(Me.txtTrasbordo)
         Me.Controls.Add(Me.lblElevador)
@@ -859,8 +859,8 @@ Partial Class frmRemito
     Friend WithEvents txtHoraSalida As System.Windows.Forms.TextBox
     Friend WithEvents lblPersonalCarga As System.Windows.Forms.Label
     Friend WithEvents txtPersonalCarga As System.Windows.Forms.TextBox
-    Friend WithEvents lblPersolanPiso As System.Windows.Forms.Label
-    Friend WithEvents txtPersolanPiso As System.Windows.Forms.TextBox
+    Friend WithEvents lblPersonalPiso As System.Windows.Forms.Label
+    Friend WithEvents txtPersonalPiso As System.Windows.Forms.TextBox
     Friend WithEvents lblTrasbordo As System.Windows.Forms.Label
     Friend WithEvents txtTrasbordo As System.Windows.Forms.TextBox
     Friend WithEvents lblElevador As System.Windows.Forms.Label

@@ -42,7 +42,7 @@ Public Class pRemito
 		' Built from the date parts alone, so the time of day and the machine's date format play
 		' no part. Month and day are not zero-padded: day 7 of month 3 gives "-3-7".
 		Dim fechaFinalPallet As String = remito.Fecha.Year() & "-" & remito.Fecha.Month() & "-" & remito.Fecha.Day()
-		' Clears the shared DataSet before obtenerUltimoNumeo fills its "remito" table, so the row
+		' Clears the shared DataSet before obtenerUltimoNumero fills its "remito" table, so the row
 		' read there is the fresh MAX result and not a leftover.
 		datos.Reset()
 		' connGlobal is a connection shared with the rest of the program. Fill opens it if it is
@@ -58,7 +58,7 @@ Public Class pRemito
 		If (Not remito.Numero Is Nothing) Then
 			numeroAInsertar = remito.Numero
 		Else
-			numeroAInsertar = obtenerUltimoNumeo(remito.Tipo) + 1
+			numeroAInsertar = obtenerUltimoNumero(remito.Tipo) + 1
 		End If
 
 		' Drops the MAX result table. The DataSet is shared by every method of this class.
@@ -143,7 +143,7 @@ Public Class pRemito
 	''' type gets number 1. This fills the shared DataSet without resetting it, so callers reset
 	''' first; otherwise Rows(0) could be a row left from an earlier fill.
 	''' </summary>
-	Public Function obtenerUltimoNumeo(ByVal tipo As String)
+	Public Function obtenerUltimoNumero(ByVal tipo As String)
 		command.Connection = connGlobal
 		command.Parameters.Clear()
 		command.CommandText = "select max(numero) as numero from remito where tipo=@tipo"
