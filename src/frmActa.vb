@@ -1,40 +1,40 @@
 Public Class frmActa
-    Private Sub txtGenerar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdGenerar.Click
+    Private Sub cmdGenerar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdGenerar.Click
         Cursor.Current = Cursors.WaitCursor
-        Dim rem0 As Remito
+        Dim remito As Remito
         ' Any value other than "DALROZA" uses the Pena note system.
         If sistemaRemito = "DALROZA" Then
 
             frmRemito.lblComentarioActa.Text = txtTexto.Text
 
-            Dim n As New pRemito
-            rem0 = n.obtenerRemitoPorId(frmRemito.txtId.Text, False)
+            Dim pRemito As New pRemito
+            remito = pRemito.obtenerRemitoPorId(frmRemito.txtId.Text, False)
             ' modificarRemito and the PDF find the note by Numero.
-            rem0.Numero = frmRemito.txtId.Text
-            rem0.ComentarioActa = txtTexto.Text
-            n.modificarRemito(rem0)
+            remito.Numero = frmRemito.txtId.Text
+            remito.ComentarioActa = txtTexto.Text
+            pRemito.modificarRemito(remito)
             ' Refreshed after the save so the list shows the new comment.
             frmListaRemitos.traerDatos()
             frmRemito.lblTieneActa.Visible = True
         Else
             frmRemitoPena.lblComentarioActa.Text = txtTexto.Text
-            Dim rem1 As New pRemitoPena
+            Dim pRemitoPena As New pRemitoPena
 
-            rem0 = rem1.obtenerRemitoPorId(frmRemitoPena.txtId.Text)
+            remito = pRemitoPena.obtenerRemitoPorId(frmRemitoPena.txtId.Text)
 
-            rem0.ComentarioActa = txtTexto.Text
-            rem1.modificarRemito(rem0)
+            remito.ComentarioActa = txtTexto.Text
+            pRemitoPena.modificarRemito(remito)
 
             ' Set after the save, so the id reaches only the PDF and is not stored as the note
             ' number.
-            rem0.Numero = frmRemitoPena.txtId.Text
+            remito.Numero = frmRemitoPena.txtId.Text
             frmListaRemitosPena.traerDatos()
             frmRemitoPena.lblTieneActa.Visible = True
         End If
 
         Dim u As New Utilidades
 
-        u.crearPDFActa(rem0)
+        u.crearPDFActa(remito)
         Me.Close()
 
     End Sub

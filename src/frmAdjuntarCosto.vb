@@ -83,7 +83,7 @@ Public Partial Class frmAdjuntarCosto
 		cboRemito.AutoCompleteSource = AutoCompleteSource.CustomSource
 	End Sub
 
-	Public Sub CboClienteLostFocus(ByVal sender As Object, ByVal e As EventArgs) Handles cboRemito.LostFocus
+	Public Sub CboRemitoLostFocus(ByVal sender As Object, ByVal e As EventArgs) Handles cboRemito.LostFocus
 		Dim nombre As String = ""
 		Dim ini As Integer
 		Dim fin As Integer

@@ -48,7 +48,7 @@ Public Class frmAdjuntarCostoPena
         cboRemito.AutoCompleteSource = AutoCompleteSource.CustomSource
     End Sub
 
-    Public Sub CboClienteLostFocus(sender As Object, e As EventArgs) Handles cboRemito.LostFocus
+    Public Sub CboRemitoLostFocus(sender As Object, e As EventArgs) Handles cboRemito.LostFocus
         Dim temp As String
         Dim id, numchr As Integer
 
@@ -156,29 +156,29 @@ Public Class frmAdjuntarCostoPena
         ' Carga de la grilla
         ' Menos 2, porque la última es la del total, que no se tiene en cuenta
         For i As Integer = 0 To lstCostosElegidos.RowCount - 2
-            Dim z As New CostoRemito
+            Dim costoRemito As New CostoRemito
 
             ' Rows loaded from the database carry their id in column 0. Rows added on this form
-            ' carry "" and leave z.Id at its default.
+            ' carry "" and leave costoRemito.Id at its default.
             If lstCostosElegidos.Rows(i).Cells(0).Value.ToString() <> "" Then
-                z.Id = lstCostosElegidos.Rows(i).Cells(0).Value
+                costoRemito.Id = lstCostosElegidos.Rows(i).Cells(0).Value
             End If
 
-            z.CodigoCosto = lstCostosElegidos.Rows(i).Cells(1).Value
-            z.Costo = lstCostosElegidos.Rows(i).Cells(2).Value
-            z.Monto = lstCostosElegidos.Rows(i).Cells(3).Value
-            z.MontoReal = lstCostosElegidos.Rows(i).Cells(4).Value
+            costoRemito.CodigoCosto = lstCostosElegidos.Rows(i).Cells(1).Value
+            costoRemito.Costo = lstCostosElegidos.Rows(i).Cells(2).Value
+            costoRemito.Monto = lstCostosElegidos.Rows(i).Cells(3).Value
+            costoRemito.MontoReal = lstCostosElegidos.Rows(i).Cells(4).Value
             ' Saved real amounts use a comma decimal to match the es-ES culture set on load, so
             ' "12.50" typed in the grid is saved as "12,50". The suggested amount is passed
             ' unchanged.
-            z.MontoReal = z.MontoReal.Replace(".", ",")
-            z.IdCosto = lstCostosElegidos.Rows(i).Cells(5).Value
+            costoRemito.MontoReal = costoRemito.MontoReal.Replace(".", ",")
+            costoRemito.IdCosto = lstCostosElegidos.Rows(i).Cells(5).Value
             ' Column 6 is Nothing for rows added by agregarCostos and the loaders, which pass at
             ' most six values.
-            z.Comentario = lstCostosElegidos.Rows(i).Cells(6).Value
+            costoRemito.Comentario = lstCostosElegidos.Rows(i).Cells(6).Value
 
 
-            listaCostoRemito.Add(z)
+            listaCostoRemito.Add(costoRemito)
         Next
 
         If cboRemito.Text <> "" Then
@@ -519,10 +519,10 @@ Public Class frmAdjuntarCostoPena
         ' After a sort the TOTAL row may land first. It is moved back to the end, with each total
         ' re-added in the column it came from.
         If textoCelda = "TOTAL" Then
-            Dim precioReal As String = lstCostosElegidos.Rows(0).Cells(3).Value
-            Dim precioSugerido As String = lstCostosElegidos.Rows(0).Cells(4).Value
+            Dim precioSugerido As String = lstCostosElegidos.Rows(0).Cells(3).Value
+            Dim precioReal As String = lstCostosElegidos.Rows(0).Cells(4).Value
             lstCostosElegidos.Rows.Remove(lstCostosElegidos.Rows(0))
-            lstCostosElegidos.Rows.Add("", "", "", precioReal, precioSugerido)
+            lstCostosElegidos.Rows.Add("", "", "", precioSugerido, precioReal)
         End If
 
     End Sub

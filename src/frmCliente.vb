@@ -246,11 +246,11 @@ Public Class frmCliente
 
             If resultado = DialogResult.Yes Then
 
-                Dim eliminarSubSnum As Boolean
+                Dim eliminado As Boolean
                 ' The hidden Id is passed. The row is removed from the list only when the delete
                 ' reports success.
-                eliminarSubSnum = p.eliminarCliente(lstLista.Items(lstLista.SelectedIndices(0)).SubItems(0).Text)
-                If eliminarSubSnum = True Then
+                eliminado = p.eliminarCliente(lstLista.Items(lstLista.SelectedIndices(0)).SubItems(0).Text)
+                If eliminado = True Then
                     lstLista.SelectedItems(0).Remove()
                     MessageBox.Show("Registro eliminado", "", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     ' Cleared so the next save inserts a new client.

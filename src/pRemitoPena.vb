@@ -124,10 +124,10 @@ Public Class pRemitoPena
         ' max(id) reads the highest id in the whole table, not one tied to this connection's
         ' insert. On an empty table it returns NULL, and assigning that DBNull to an Integer
         ' throws.
-        Dim remito As Integer = dataset.Tables("remito_pena").Rows(0).Item("id")
+        Dim ultimoId As Integer = dataset.Tables("remito_pena").Rows(0).Item("id")
 
 
-        Return remito
+        Return ultimoId
 
     End Function
 
