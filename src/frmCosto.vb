@@ -147,7 +147,7 @@ Public Class frmCosto
 					' MySQL error 1451 is a foreign key failure, raised here when a delivery note
 					' still references this cost, so the user gets a specific message instead of
 					' the raw error.
-					If exMysql.Number = 1451 Then
+					If exMysql.Number = MySql.Data.MySqlClient.MySqlErrorCode.RowIsReferenced2 Then
 						MessageBox.Show("No se puede eliminar porque está agregado a un remito", "", MessageBoxButtons.OK, MessageBoxIcon.Error)
 					Else
 						MessageBox.Show("Error! - " & exMysql.Message(), "", MessageBoxButtons.OK, MessageBoxIcon.Error)
